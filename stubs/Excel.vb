@@ -51,7 +51,9 @@ Namespace Microsoft.Office.Interop.Excel
                     Dim rows As New List(Of Object())
                     While reader.Read()
                         Dim row(reader.FieldCount - 1) As Object
-                        reader.GetValues(row)
+                        For column = 0 To row.Length - 1
+                            row(column) = reader.GetValue(column)
+                        Next
                         rows.Add(row)
                     End While
                     Sheets.Add(New Worksheet With {.Rows = rows})

@@ -43,7 +43,8 @@ Public Class FindTests
         Dim layers = Ctl(Of ComboBox)("cmb_Layers")
         Dim found As New List(Of String)
         For choice = 0 To 6
-            Answering(Sub() layers.SelectedIndex = choice, If(choice = 5, "*ote*", "Walls"))
+            Dim index = choice
+            Answering(Sub() layers.SelectedIndex = index, If(index = 5, "*ote*", "Walls"))
             Click("btn_FindAll")
             found.Add(Selected(app))
         Next

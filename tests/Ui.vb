@@ -18,11 +18,6 @@ Public MustInherit Class Ui
     Protected Form As Find_Replace.Form1
     Protected Folder As String
 
-    Shared Sub New()
-        ' Keeps the tests off the user's own settings.
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", IO.Path.Combine(IO.Path.GetTempPath(), "FindReplace.Tests.registry"))
-    End Sub
-
     <SetUp> Public Sub NewFolder()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(Folder)
