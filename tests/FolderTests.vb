@@ -10,12 +10,6 @@ Public Class FolderTests
         Answering(Sub() Click("btn_BrouseVsd"), "")
     End Sub
 
-    Private Sub Replace(pattern As String, substitute As String)
-        Ctl(Of ComboBox)("cmb_Pattern").Text = pattern
-        Ctl(Of ComboBox)("cmb_Substitute").Text = substitute
-        Click("btn_ReplaceAll")
-    End Sub
-
     <Test> Public Sub FolderRunOpensReplacesAndSavesEachChangedDrawing()
         Dim a = Write("a.vsdx", Plan), b = Write("b.VSD", "<Document><Page Name='P'/></Document>"), c = Write("sub/c.vsdx", Plan)
         Write("notes.txt", "Kitchen")

@@ -4,12 +4,6 @@ Imports NUnit.Framework
 Public Class ReplaceTests
     Inherits Ui
 
-    Private Sub Replace(pattern As String, substitute As String)
-        Ctl(Of ComboBox)("cmb_Pattern").Text = pattern
-        Ctl(Of ComboBox)("cmb_Substitute").Text = substitute
-        Click("btn_ReplaceAll")
-    End Sub
-
     <Test> Public Sub ReplaceAllChangesTheActivePageAndKeepsBothHistories()
         Dim app = Start(Write("plan.vsdx", Plan))
         Replace("Kitchen", "Room")

@@ -13,11 +13,8 @@ Public Class SettingsTests
             Ctl(Of ComboBox)("cmb_Layers").SelectedIndex = 2
             Ctl(Of CheckBox)("ckb_IgnoreCase").Checked = True
             Ctl(Of NumericUpDown)("num_StartPosition").Value = 3
-            For Each pair In {"one", "two"}
-                Ctl(Of ComboBox)("cmb_Pattern").Text = pair
-                Ctl(Of ComboBox)("cmb_Substitute").Text = pair & "!"
-                Click("btn_ReplaceAll")
-            Next
+            Replace("one", "one!")
+            Replace("two", "two!")
             Click("btn_Close")
             Start(plan1)
             Assert.That(Form.TopMost)

@@ -55,6 +55,13 @@ Public MustInherit Class Ui
         Ctl(Of Button)(name).PerformClick()
     End Sub
 
+    ''' <summary>Fills "Найти:" and "Заменить:" and clicks "Заменить все".</summary>
+    Protected Sub Replace(pattern As String, substitute As String)
+        Ctl(Of ComboBox)("cmb_Pattern").Text = pattern
+        Ctl(Of ComboBox)("cmb_Substitute").Text = substitute
+        Click("btn_ReplaceAll")
+    End Sub
+
     ''' <summary>Every shape's Name=Text of a document, subshapes after their group.</summary>
     Protected Shared Function Texts(doc As Visio.Document) As String
         Dim all As New List(Of String)
