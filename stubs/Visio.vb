@@ -108,7 +108,7 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Page
-        Public ReadOnly Property Document As Document
+        Friend ReadOnly Document As Document
         Public ReadOnly Property Name As String
         Public ReadOnly Property Background As Boolean
         Public ReadOnly Property Type As Short = 1

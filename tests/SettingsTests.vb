@@ -6,27 +6,23 @@ Public Class SettingsTests
     <Test> Public Sub CloseSavesTheSettingsAndHistoriesThatTheNextStartRestores()
         Dim plan1 = Write("plan.vsdx", Plan)
         Start(plan1)
-        Try
-            Ctl(Of CheckBox)("ckb_TopMost").Checked = True
-            Assert.That(Form.TopMost)
-            Ctl(Of CheckBox)("ckb_SubShapes").Checked = True
-            Ctl(Of ComboBox)("cmb_Layers").SelectedIndex = 2
-            Ctl(Of CheckBox)("ckb_IgnoreCase").Checked = True
-            Ctl(Of NumericUpDown)("num_StartPosition").Value = 3
-            Replace("one", "one!")
-            Replace("two", "two!")
-            Click("btn_Close")
-            Start(plan1)
-            Assert.That(Form.TopMost)
-            Assert.That(Ctl(Of CheckBox)("ckb_SubShapes").Checked)
-            Assert.That(Ctl(Of ComboBox)("cmb_Layers").SelectedIndex, [Is].EqualTo(2))
-            Assert.That(Ctl(Of CheckBox)("ckb_IgnoreCase").Checked)
-            Assert.That(Ctl(Of CheckBox)("ckb_None").Checked, [Is].False)
-            Assert.That(Ctl(Of NumericUpDown)("num_StartPosition").Value, [Is].EqualTo(3))
-            Assert.That(Ctl(Of ComboBox)("cmb_Pattern").Items, [Is].EqualTo({"two", "one"}))
-            Assert.That(Ctl(Of ComboBox)("cmb_Substitute").Items, [Is].EqualTo({"two!", "one!"}))
-        Finally
-            DeleteSetting("Find&Replace")
-        End Try
+        Ctl(Of CheckBox)("ckb_TopMost").Checked = True
+        Assert.That(Form.TopMost)
+        Ctl(Of CheckBox)("ckb_SubShapes").Checked = True
+        Ctl(Of ComboBox)("cmb_Layers").SelectedIndex = 2
+        Ctl(Of CheckBox)("ckb_IgnoreCase").Checked = True
+        Ctl(Of NumericUpDown)("num_StartPosition").Value = 3
+        Replace("one", "one!")
+        Replace("two", "two!")
+        Click("btn_Close")
+        Start(plan1)
+        Assert.That(Form.TopMost)
+        Assert.That(Ctl(Of CheckBox)("ckb_SubShapes").Checked)
+        Assert.That(Ctl(Of ComboBox)("cmb_Layers").SelectedIndex, [Is].EqualTo(2))
+        Assert.That(Ctl(Of CheckBox)("ckb_IgnoreCase").Checked)
+        Assert.That(Ctl(Of CheckBox)("ckb_None").Checked, [Is].False)
+        Assert.That(Ctl(Of NumericUpDown)("num_StartPosition").Value, [Is].EqualTo(3))
+        Assert.That(Ctl(Of ComboBox)("cmb_Pattern").Items, [Is].EqualTo({"two", "one"}))
+        Assert.That(Ctl(Of ComboBox)("cmb_Substitute").Items, [Is].EqualTo({"two!", "one!"}))
     End Sub
 End Class

@@ -18,7 +18,8 @@ Public MustInherit Class Ui
     Protected Form As Find_Replace.Form1
     Protected Folder As String
 
-    <SetUp> Public Sub NewFolder()
+    <SetUp> Public Sub NewFolderAndNoSettings()
+        If GetSetting("Find&Replace", "Settings", "Top") <> "" Then DeleteSetting("Find&Replace")
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(Folder)
     End Sub
