@@ -6,10 +6,8 @@ Namespace Scripting
         Public Function GetFolder(folderPath As String) As Folder
             Return New Folder(New IO.DirectoryInfo(folderPath))
         End Function
-        ''' <summary>Only iomode 8 (ForAppending) is kept; create makes the file where it is missing.</summary>
+        ''' <summary>Form1 asks only for iomode 8 (ForAppending) with create: the file is appended to, and made where it is missing.</summary>
         Public Function OpenTextFile(fileName As String, iomode As Integer, create As Boolean) As TextStream
-            If iomode <> 8 Then Throw New NotSupportedException("Only appending (iomode 8) is kept.")
-            If Not create AndAlso Not IO.File.Exists(fileName) Then Throw New IO.FileNotFoundException("File not found", fileName)
             Return New TextStream(New IO.StreamWriter(fileName, True))
         End Function
     End Class

@@ -217,10 +217,9 @@ Namespace Microsoft.Office.Interop.Visio
     Public Class Layer
         Public Property Name As String
         Friend Visible As Boolean
-        ''' <summary>Only cell 4, the layer's visibility, is kept: its Result is 1 when visible, else 0.</summary>
+        ''' <summary>Only cell 4, the layer's visibility, is kept, whatever the index: its Result is 1 when visible, else 0.</summary>
         Public ReadOnly Property CellsC(index As Short) As Cell
             Get
-                If index <> 4 Then Throw New NotSupportedException("Only the layer's cell 4 (visible) is kept.")
                 Return New Cell With {.Value = If(Visible, 1, 0)}
             End Get
         End Property

@@ -29,7 +29,7 @@ Public Class FindTests
     End Sub
 
     <Test> Public Sub FindAllWithNothingToFindOrToSearchShowsItsMessage()
-        Dim app = Start(Write("plan.vsdx", Plan))
+        Start(Write("plan.vsdx", Plan))
         Assert.That(Answering(Sub() Click("btn_FindAll")).Single(), Does.StartWith("Поле 'Найти' пусто."))
         Ctl(Of ComboBox)("cmb_Pattern").Text = "Kitchen"
         Ctl(Of CheckBox)("ckb_OnlySelect").Checked = True
