@@ -41,11 +41,12 @@ Public Class Form1
     ''' </summary>
     Dim ReplaceAllClick As Boolean
     ''' <summary>
-    ''' Set when a per-pair regex fails to compile in ReplaceSubstitutionSH. OpenVisioFile then
-    ''' closes the current document unsaved, and DocFromFolder stops opening further files.
+    ''' Set when a per-pair regex fails to compile in ReplaceSubstitutionSH. The walk then skips the
+    ''' remaining shapes, OpenVisioFile closes the current document unsaved, and DocFromFolder stops
+    ''' opening further files. Both replace buttons clear it before a run.
     ''' </summary>
     Dim bStop As Boolean
-    Dim DocCount, PageCount, ShapeCount, ReplaceCount, SelectCount As Short
+    Dim DocCount, PageCount, ShapeCount, ReplaceCount, SelectCount As Integer
     ''' <summary>
     ''' Upper bound on how many Pattern_n and Substitute_n history entries SaveSettings reads from
     ''' and writes to the registry.
@@ -85,6 +86,11 @@ ErChk:
         ' the waiting text.
         If String.IsNullOrEmpty(cmb_Pattern.Text) Then MSG(6) : Exit Sub
         If Not SetRegExp() Then Exit Sub
+        Try    ' Проверяем наличие запущенного Visio
+            vsoApp = GetObject(, "Visio.Application")
+        Catch
+            MSG(2) : Exit Sub
+        End Try
         ShapeCount = 0 : SelectCount = 0
         Dim atcShColl As Object
         If ckb_OnlySelect.Checked Then
@@ -109,10 +115,10 @@ ErChk:
     ''' <summary>
     ''' Selects the shape in the active window when its text matches the pattern and it passes the
     ''' shape-type and layer filters, then recurses into subshapes if they are enabled. A shape with
-    ''' empty text returns at once, so it is neither counted nor descended into.
+    ''' empty text, such as a plain group, is not counted, but its subshapes are still searched.
     ''' </summary>
     Private Sub SelectShapeFindAll(ByVal sh As Object)
-        If Len(sh.Characters.Text) = 0 Then Exit Sub
+        If Len(sh.Characters.Text) = 0 Then GoTo subShapes
         ' From here on, COM or selection errors are swallowed. Err.Number is checked after Select
         ' so that only selections that succeeded are counted.
         On Error Resume Next
@@ -131,6 +137,7 @@ ErChk:
             If Err.Number = 0 Then SelectCount = SelectCount + 1
         End If
         ShapeCount = ShapeCount + 1
+subShapes:
         If ckb_SubShapes.Checked Then
             For n As Short = 1 To sh.Shapes.Count
                 SelectShapeFindAll(sh.Shapes(n))
@@ -140,6 +147,7 @@ ErChk:
     Private Sub btn_ReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ReplaceAll.Click
         If String.IsNullOrEmpty(cmb_Pattern.Text) Then MSG(6) : Exit Sub
         ReplaceAllClick = True
+        bStop = False
         SelectionProcedures()
     End Sub
     Private Sub btn_ExecuteFromFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ExecuteFromFile.Click
@@ -148,6 +156,8 @@ ErChk:
         ' MSG(1). Every other case runs the file-based operation and exits.
         If opt_DocumentsFromFolder.Checked And Len(PathFolderName) = 0 Then
         Else
+            ' A path restored from the registry enables this button before any pairs are loaded.
+            If arrTXT Is Nothing Then MSG(3) : Exit Sub
             ReplaceAllClick = False
             SelectionProcedures()
             Exit Sub
@@ -245,9 +255,10 @@ ErChk:
     ''' <summary>
     ''' Applies the operation chosen for this run to one shape, then recurses into its subshapes
     ''' when that option is on. Unlike the Find All walk, every visited shape is counted and
-    ''' descended into, even when its text is empty.
+    ''' descended into, even when its text is empty, until bStop ends the run.
     ''' </summary>
     Private Sub SelectOperationForSHAndSubSH(ByVal sh As Object)
+        If bStop Then Exit Sub
         Select Case OperationCode
             Case 1 : ReplaceRegExpSH(sh)
             Case 2 : ReplaceEasySH(sh)
@@ -324,7 +335,7 @@ ErChk:
     End Sub
     Private Sub DocFromFolder()
         If Not ReplaceAllClick Then
-            If UBound(arrTXT, 2) = 0 Then MSG(3) : Exit Sub
+            If UBound(arrTXT, 2) < 0 Then MSG(3) : Exit Sub
         End If
         ' An invisible instance is created only when no Visio was attached. If it ends with no
         ' documents open, the last block quits it and clears vsoApp so the next run starts fresh.
@@ -385,8 +396,8 @@ ErChk:
         If Not doc.Saved Then
             If ckb_DocSaveAs.Checked Then
                 ' The new name inserts _New before the extension, as in plan.vsdx becoming
-                ' plan_New.vsdx. Replace changes every ".vsd" occurrence in the full path.
-                doc.SaveAsEx(Replace(PathName, ".vsd", "_New.vsd"), 2)
+                ' plan_New.vsdx, whatever the extension's case.
+                doc.SaveAsEx(IO.Path.ChangeExtension(PathName, Nothing) & "_New" & IO.Path.GetExtension(PathName), 2)
             Else
                 doc.Save()
             End If
@@ -414,8 +425,8 @@ closeDoc:
                 OpenExcelFile()
                 WindowState = Windows.Forms.FormWindowState.Normal
             End If
-            ' The count is read from arrTXT's second bound, so a load that failed early still
-            ' reports one pair, the empty one left by ReDim.
+            ' The count is read from arrTXT's second bound, so a load that failed before the list
+            ' was sized, such as a cancelled range prompt, reports no pairs.
             lbl_Info.Text = "Количество пар слов: " & UBound(arrTXT, 2) + 1
         End If
     End Sub
@@ -426,7 +437,7 @@ closeDoc:
     ''' unsaved and quits Excel.
     ''' </summary>
     Private Sub OpenExcelFile()
-        ReDim arrTXT(1, 0)
+        ReDim arrTXT(1, -1)
         Dim excel, ws1, MyRG1, MyRG2 As Object
         Dim j As Short
         Dim i, l, lim_i As Integer
@@ -513,22 +524,24 @@ nextEx:
     ''' <summary>
     ''' Each line is split at its first tab: the text before it is the find word and the next field
     ''' is the replacement, so "cat&lt;TAB&gt;dog" gives the pair ("cat", "dog"). Further fields are
-    ''' ignored. A line without a tab raises an error that ends reading, leaving later columns
-    ''' unfilled.
+    ''' ignored, and a line without a tab, such as a blank one, is skipped.
     ''' </summary>
     Private Sub ReadTxtFile()
-        ReDim arrTXT(1, 0)
+        ReDim arrTXT(1, -1)
         On Error GoTo nexTXT
         Dim allLines() As String = System.IO.File.ReadAllLines(txt_PathFile.Text)
         ' Sized from the line count, so an empty file yields UBound -1 and the loop does not run.
         ReDim arrTXT(1, UBound(allLines))
-        Dim n As Short
+        Dim n, p As Integer
         Dim lines() As String
         For n = 0 To UBound(allLines)
             lines = Split(allLines(n), vbTab)   'vbTab - символ табуляции
-            arrTXT(0, n) = lines(0)
-            arrTXT(1, n) = lines(1)
+            If UBound(lines) = 0 Then Continue For
+            arrTXT(0, p) = lines(0)
+            arrTXT(1, p) = lines(1)
+            p = p + 1
         Next n
+        ReDim Preserve arrTXT(1, p - 1)
 nexTXT:
     End Sub
     '_____ Запись в лог ________________________________________
@@ -608,7 +621,8 @@ nexTXT:
                 msgText = "Задать имя слоя для поиска."
         End Select
         strLayer = InputBox(msgText, appName)
-        If String.IsNullOrEmpty(strLayer) Then GetLayer(arg)
+        ' Cancelling, or giving no name, goes back to the choice that needs none.
+        If String.IsNullOrEmpty(strLayer) Then cmb_Layers.SelectedIndex = 4
     End Sub
     Private Sub MSG(ByVal arg As Object)
         Dim msgText As String = String.Empty

@@ -26,6 +26,12 @@ Public Class FindTests
         Click("btn_FindAll")
         Assert.That(Selected(app), [Is].EqualTo("Sub;Wall"))
         Assert.That(Ctl(Of Label)("lbl_Progress").Text, [Is].EqualTo("Готово! Обработано фигур: 2. Выделено: 2."))
+
+        app = Start(Write("group.vsdx", "<Document><Page Name='P'><Shape Name='Group'><Shape Name='Door' Text='door'/></Shape></Page></Document>"))
+        Ctl(Of CheckBox)("ckb_SubShapes").Checked = True
+        Ctl(Of ComboBox)("cmb_Pattern").Text = "door"
+        Click("btn_FindAll")
+        Assert.That(Selected(app), [Is].EqualTo("Door"))
     End Sub
 
     <Test> Public Sub FindAllWithNothingToFindOrToSearchShowsItsMessage()

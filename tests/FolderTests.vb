@@ -11,7 +11,7 @@ Public Class FolderTests
     End Sub
 
     <Test> Public Sub FolderRunOpensReplacesAndSavesEachChangedDrawing()
-        Dim a = Write("a.vsdx", Plan), b = Write("b.VSD", "<Document><Page Name='P'/></Document>"), c = Write("sub/c.vsdx", Plan)
+        Dim a = Write("a.VSDX", Plan), b = Write("b.VSD", "<Document><Page Name='P'/></Document>"), c = Write("sub/c.vsdx", Plan)
         Write("notes.txt", "Kitchen")
         Start()
         Assert.That(Answering(Sub() Replace("Kitchen$", "Room")).Single(), [Is].EqualTo("Не выбрана папка с документами!"))
@@ -27,11 +27,11 @@ Public Class FolderTests
         Ctl(Of CheckBox)("ckb_IncludingSubFolders").Checked = False
         Ctl(Of CheckBox)("ckb_DocSaveAs").Checked = True
         Replace("Room", "Hall")
-        Assert.That(IO.File.ReadAllText(IO.Path.Combine(Folder, "a_New.vsdx")), Does.Contain("Text=""Hall"""))
+        Assert.That(IO.File.ReadAllText(IO.Path.Combine(Folder, "a_New.VSDX")), Does.Contain("Text=""Hall"""))
         Assert.That(IO.File.ReadAllText(a) & IO.File.ReadAllText(c), Does.Not.Contain("Hall"))
     End Sub
 
-    <Test> Public Sub PairThatDoesNotCompileStopsTheFolderRunUnsaved()
+    <Test> Public Sub PairsRunOverTheFolderAndOneThatDoesNotCompileStopsItUnsaved()
         Dim a = Write("a.vsdx", Plan), c = Write("sub/c.vsdx", Plan)
         Start()
         ChooseFolder()
@@ -40,6 +40,13 @@ Public Class FolderTests
         Assert.That(Answering(Sub() Click("btn_ExecuteFromFile")).Single(), Does.StartWith("Проблема:"))
         Assert.That(IO.File.ReadAllText(a) & IO.File.ReadAllText(c), Does.Not.Contain("Room"))
         Assert.That(Ctl(Of Label)("lbl_Progress").Text, Does.StartWith("Готово! Обработано документов: 1. Страниц: 0. Фигур: 1."))
+
+        Replace("Kitchen$", "Room")
+        Assert.That(IO.File.ReadAllText(c), Does.Contain("Text=""Room"""))
+        Answering(Sub() Click("btn_BrouseFile"), Write("pair.txt", "Room" & vbTab & "Hall"))
+        Ctl(Of CheckBox)("ckb_PasteRegExp").Checked = False
+        Assert.That(Answering(Sub() Click("btn_ExecuteFromFile")), [Is].Empty)
+        Assert.That(IO.File.ReadAllText(a) & IO.File.ReadAllText(c), Does.Not.Contain("Room"))
     End Sub
 
     <Test> Public Sub ChangeLogGetsABlockForEachRunThatReplaces()

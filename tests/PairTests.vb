@@ -18,11 +18,15 @@ Public Class PairTests
     End Sub
 
     <Test> Public Sub PairsAsRegularExpressionsApplyInTurn()
-        Dim app = Start(Write("plan.vsdx", "<Document><Page Name='P'><Shape Name='S' Text='Kitchen sink'/></Page></Document>"))
+        Dim app = Start(Write("plan.vsdx", "<Document><Page Name='P'><Shape Name='S' Text='Kitchen sink'/><Shape Name='T' Text='Tap'/></Page></Document>"))
         Load(Write("pairs.txt", "Kit(\w+)" & vbTab & "Cook$1" & vbLf & "^Cook" & vbTab & "Chef"))
         Ctl(Of CheckBox)("ckb_PasteRegExp").Checked = True
         Click("btn_ExecuteFromFile")
-        Assert.That(Texts(app.ActiveDocument), [Is].EqualTo("S=Chefchen sink"))
+        Assert.That(Texts(app.ActiveDocument), [Is].EqualTo("S=Chefchen sink;T=Tap"))
+
+        ' A pair that does not compile is told once and ends the run.
+        Load(Write("bad.txt", "(" & vbTab & "x"))
+        Assert.That(Answering(Sub() Click("btn_ExecuteFromFile")).Single(), Does.StartWith("Проблема:"))
     End Sub
 
     <Test> Public Sub PairsFromAWorkbookLoadFromTheChosenRanges()
@@ -37,6 +41,6 @@ Public Class PairTests
         Console.SetOut(shown)
         Load(workbook, "A1:A3", Nothing)
         Assert.That(shown.ToString(), Does.Contain("Excel: close Pairs.xlsx").And.Contains("Excel: quit"))
-        Assert.That(Ctl(Of Label)("lbl_Info").Text, [Is].EqualTo("Количество пар слов: 1"))
+        Assert.That(Ctl(Of Label)("lbl_Info").Text, [Is].EqualTo("Количество пар слов: 0"))
     End Sub
 End Class

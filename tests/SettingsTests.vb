@@ -14,6 +14,8 @@ Public Class SettingsTests
         Ctl(Of NumericUpDown)("num_StartPosition").Value = 3
         Replace("one", "one!")
         Replace("two", "two!")
+        Dim pairs = Write("pairs.txt", "one" & vbTab & "1")
+        Answering(Sub() Click("btn_BrouseFile"), pairs)
         Click("btn_Close")
         Start(plan1)
         Assert.That(Form.TopMost)
@@ -24,5 +26,8 @@ Public Class SettingsTests
         Assert.That(Ctl(Of NumericUpDown)("num_StartPosition").Value, [Is].EqualTo(3))
         Assert.That(Ctl(Of ComboBox)("cmb_Pattern").Items, [Is].EqualTo({"two", "one"}))
         Assert.That(Ctl(Of ComboBox)("cmb_Substitute").Items, [Is].EqualTo({"two!", "one!"}))
+        ' The restored path enables "Выполнить", but its pairs are not loaded yet.
+        Assert.That(Ctl(Of TextBox)("txt_PathFile").Text, [Is].EqualTo(pairs))
+        Assert.That(Answering(Sub() Click("btn_ExecuteFromFile")).Single(), [Is].EqualTo("Нет списка для поиска!"))
     End Sub
 End Class
