@@ -91,6 +91,7 @@ ErChk:
         Catch
             MSG(2) : Exit Sub
         End Try
+        If vsoApp.ActiveDocument Is Nothing Then MSG(2) : Exit Sub
         ShapeCount = 0 : SelectCount = 0
         Dim atcShColl As Object
         If ckb_OnlySelect.Checked Then
@@ -173,9 +174,11 @@ subShapes:
         If Not opt_DocumentsFromFolder.Checked Then
             On Error Resume Next    ' Проверяем наличие запущенного Visio
             ' Re-attaches on every run so that a Visio started or restarted after the form loaded
-            ' is picked up. Failure shows MSG(2) and aborts before any counters change.
+            ' is picked up. Failure, or a Visio with no document open, shows MSG(2) and aborts
+            ' before any counters change.
             vsoApp = GetObject(, "Visio.Application")
             If Err.Number Then MSG(2) : Exit Sub
+            If vsoApp.ActiveDocument Is Nothing Then MSG(2) : Exit Sub
         Else
             If Len(PathFolderName) = 0 Then MSG(1) : Exit Sub
         End If

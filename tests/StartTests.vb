@@ -20,5 +20,9 @@ Public Class StartTests
         Ctl(Of ComboBox)("cmb_Pattern").Text = "sink"
         Click("btn_FindAll")
         Assert.That(Selected(app), [Is].EqualTo("Free"))
+
+        app.ActiveDocument.Close()
+        Assert.That(Answering(Sub() Click("btn_FindAll")).Single(), [Is].EqualTo("Отсутствуют открытые документы Visio!"))
+        Assert.That(Answering(Sub() Replace("sink", "tap")).Single(), [Is].EqualTo("Отсутствуют открытые документы Visio!"))
     End Sub
 End Class
