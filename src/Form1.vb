@@ -441,24 +441,24 @@ closeDoc:
     ''' </summary>
     Private Sub OpenExcelFile()
         ReDim arrTXT(1, -1)
-        Dim excel, ws1, MyRG1, MyRG2 As Object
+        Dim excel, wb, MyRG1, MyRG2 As Object
         Dim j As Short
         Dim i, l, lim_i As Integer
         excel = CreateObject("Excel.Application")
         excel.Visible = True
-        ws1 = excel.Workbooks.Open(txt_PathFile.Text)
-        ws1.Activate()
+        wb = excel.Workbooks.Open(txt_PathFile.Text)
+        wb.Activate()
         On Error GoTo nextEx
-a1:
-        excel.Goto(Reference:=ws1.Worksheets(1).Range("A1"))
+selectRanges:
+        excel.Goto(Reference:=wb.Worksheets(1).Range("A1"))
         excel.ActiveCell.Select()
         MyRG1 = excel.InputBox(Prompt:="Выделите диапазон: 'Что найти'", Title:="Выбор диапазона", Type:=64)
-        excel.Goto(Reference:=ws1.Worksheets(1).Range("A1"))
+        excel.Goto(Reference:=wb.Worksheets(1).Range("A1"))
         excel.ActiveCell.Select()
         MyRG2 = excel.InputBox(Prompt:="Выделите диапазон: 'На что заменить'", Title:="Выбор диапазона", Type:=64)
         ' Ranges of different rank cannot be paired, so the user is asked to select both ranges
         ' again, with no limit on retries.
-        If MyRG1.Rank <> MyRG2.Rank Then MSG(4) : GoTo a1
+        If MyRG1.Rank <> MyRG2.Rank Then MSG(4) : GoTo selectRanges
         j = 0
         'Перебор двумерных массивов с разными размерностями по элементам.
         If MyRG1.Rank = 2 Then
@@ -521,7 +521,7 @@ a1:
             End If
         End If
 nextEx:
-        ws1.Close(SaveChanges:=False)
+        wb.Close(SaveChanges:=False)
         excel.Application.Quit()
     End Sub
     ''' <summary>
@@ -536,12 +536,12 @@ nextEx:
         ' Sized from the line count, so an empty file yields UBound -1 and the loop does not run.
         ReDim arrTXT(1, UBound(allLines))
         Dim n, p As Integer
-        Dim lines() As String
+        Dim fields() As String
         For n = 0 To UBound(allLines)
-            lines = Split(allLines(n), vbTab)   'vbTab - символ табуляции
-            If UBound(lines) = 0 Then Continue For
-            arrTXT(0, p) = lines(0)
-            arrTXT(1, p) = lines(1)
+            fields = Split(allLines(n), vbTab)   'vbTab - символ табуляции
+            If UBound(fields) = 0 Then Continue For
+            arrTXT(0, p) = fields(0)
+            arrTXT(1, p) = fields(1)
             p = p + 1
         Next n
         ReDim Preserve arrTXT(1, p - 1)
