@@ -363,28 +363,26 @@ subShapes:
     ''' name is lowercased before the Like test, so "Plan.VSDX" and "a.vsd" both match "*.vsd*".
     ''' </summary>
     Private Sub ReadFileNames(ByVal folder As Object)
-        Dim fil, sub_folders, sub_folder As Object
+        Dim fil, sub_folder As Object
         For Each fil In folder.Files
             If LCase(fil.Name) Like "*.vsd*" Then
                 Filenames.Add(fil.Path)
             End If
         Next fil
         If ckb_IncludingSubFolders.Checked Then
-            sub_folders = folder.SubFolders
-            For Each sub_folder In sub_folders
+            For Each sub_folder In folder.SubFolders
                 ReadFileNames(sub_folder)
             Next sub_folder
         End If
     End Sub
     Private Sub OpenVisioFile(ByVal PathName)
-        Dim doc, pgs As Object
+        Dim doc As Object
         ' The document is processed page by page with the same per-shape dispatcher as the
         ' open-document scopes.
         doc = vsoApp.Documents.OpenEx(PathName, 96)
-        pgs = doc.Pages
         Dim pg, sh As Object
         DocCount = DocCount + 1
-        For Each pg In pgs
+        For Each pg In doc.Pages
             If CheckBackgroundPage(pg) Then
                 For Each sh In pg.Shapes
                     SelectOperationForSHAndSubSH(sh)
@@ -659,7 +657,6 @@ nexTXT:
         If f <> -1 Then obj.Items.RemoveAt(f)
         obj.Items.Insert(0, tx)
         obj.SelectedIndex = 0
-        obj = Nothing
     End Sub
     '________ Работа с реестром___________________________________
     Private Sub SaveSettings(ByVal arg As Object)
