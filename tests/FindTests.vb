@@ -55,5 +55,8 @@ Public Class FindTests
             found.Add(Selected(app))
         Next
         Assert.That(found, [Is].EqualTo({"Wall;Note;Free", "Free", "Wall;Note", "Wall", "Wall;Free", "Note", "Wall"}))
+        ' A cancelled name prompt goes back to the default choice.
+        Answering(Sub() layers.SelectedIndex = 5)
+        Assert.That(layers.SelectedIndex, [Is].EqualTo(4))
     End Sub
 End Class

@@ -10,7 +10,7 @@ Public Class PairTests
     <Test> Public Sub PairsFromATextFileReplaceWholeTextsInOrder()
         Dim app = Start(Write("plan.vsdx", "<Document><Page Name='P'><Shape Name='S1' Text='A'/><Shape Name='S2' Text='A b'/>" &
                               "<Shape Name='S3' Text='B'/></Page></Document>"))
-        Load(Write("pairs.txt", "A" & vbTab & "B" & vbCrLf & "B" & vbTab & "C" & vbCrLf))
+        Load(Write("pairs.txt", "A" & vbTab & "B" & vbCrLf & vbCrLf & "B" & vbTab & "C" & vbCrLf))
         Assert.That(Ctl(Of Label)("lbl_Info").Text, [Is].EqualTo("Количество пар слов: 2"))
         Click("btn_ExecuteFromFile")
         Assert.That(Texts(app.ActiveDocument), [Is].EqualTo("S1=C;S2=A b;S3=C"))
